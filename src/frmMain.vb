@@ -199,6 +199,10 @@ Public Class frmMain
 								"http://www.npr.org/streams/mp3/nprlive24.m3u", _
 								"http://www.npr.org/streams/mp3/nprlive24.m3u", False))
 
+			For Each st As clsStation In lstStations.Items
+				mStationURLs.Add(st.UKUrl)
+			Next
+
 			' Setting the index raises SelectedIndexChanged, which is the only place the Listen
 			' button gets enabled.
 			If lstStations.Items.Count > 0 Then
