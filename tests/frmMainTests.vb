@@ -79,18 +79,23 @@ Public Class frmMainTests
         Dim f As frmMain = Start()
         Assert.Contains("Failed to load the radio station list", Assert.Single(mBoxes))
         Assert.Contains(PRODUCT, mBoxes(0))
-        f.btnListen.PerformClick()
+        Raise(f, "OnKeyDown", New KeyEventArgs(Keys.NumPad5))
+        Raise(f, "OnKeyDown", New KeyEventArgs(Keys.NumPad0))
         Assert.Null(f.wmp.URL)
+        Assert.Equal(WMPLib.WMPPlayState.wmppsUndefined, f.wmp.playState)
     End Sub
 
     <Fact>
     Public Sub ListenPlaysThePlaylistsFirstStream()
         Dim f As frmMain = Start()
+        Dim statuses As New List(Of String)
+        AddHandler f.wmp.StatusChange, Sub() statuses.Add(f.lblStatus.Text)
         f.btnListen.PerformClick()
         Assert.Equal("http://stream.example/bbc_radio_one.mp3", f.wmp.URL)
         Assert.Equal(PRODUCT & " - Radio 1", f.Text)
         Assert.True(f.btnStop.Enabled)
-        Assert.Equal("Playing Radio 1", WaitFor(f, "Playing Radio 1"))
+        WaitFor(f, "Playing Radio 1")
+        Assert.Equal({"Opening audio...", "Buffering audio...", "Playing Radio 1"}, statuses)
 
         ' Enter in the list plays the selected station too; this one has an .m3u playlist.
         f.lstStations.SelectedIndex = 1
