@@ -23,25 +23,29 @@ Module StubServer
     End Sub
 
     Private Sub Answer(ByVal state As Object)
+        ' A client that goes away before it is answered is let go.
         Using client As TcpClient = CType(state, TcpClient)
-            Dim stream As NetworkStream = client.GetStream()
-            Dim reader As New StreamReader(stream, Encoding.ASCII)
-            Dim request As String = reader.ReadLine()
-            While reader.ReadLine() <> ""
-            End While
-            Dim parts As String() = If(request, "").Split(" "c)
-            Dim body As Byte() = Nothing
-            Dim url As Uri = Nothing
-            If parts.Length = 3 AndAlso parts(0) = "GET" AndAlso Uri.TryCreate(parts(1), UriKind.Absolute, url) Then
-                Dim file As String = Path.Combine(mFolder, url.Host & Uri.UnescapeDataString(url.AbsolutePath))
-                If IO.File.Exists(file) Then body = IO.File.ReadAllBytes(file)
-            End If
-            Dim status As String = If(body Is Nothing, "404 Not Found", "200 OK")
-            If body Is Nothing Then body = Encoding.ASCII.GetBytes(status)
-            Console.WriteLine(request & " -> " & status)
-            Dim head As Byte() = Encoding.ASCII.GetBytes("HTTP/1.1 " & status & vbCrLf & "Content-Length: " & body.Length & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
-            stream.Write(head, 0, head.Length)
-            stream.Write(body, 0, body.Length)
+            Try
+                Dim stream As NetworkStream = client.GetStream()
+                Dim reader As New StreamReader(stream, Encoding.ASCII)
+                Dim request As String = reader.ReadLine()
+                While reader.ReadLine() <> ""
+                End While
+                Dim parts As String() = If(request, "").Split(" "c)
+                Dim body As Byte() = Nothing
+                Dim url As Uri = Nothing
+                If parts.Length = 3 AndAlso parts(0) = "GET" AndAlso Uri.TryCreate(parts(1), UriKind.Absolute, url) Then
+                    Dim file As String = Path.Combine(mFolder, url.Host & Uri.UnescapeDataString(url.AbsolutePath))
+                    If IO.File.Exists(file) Then body = IO.File.ReadAllBytes(file)
+                End If
+                Dim status As String = If(body Is Nothing, "404 Not Found", "200 OK")
+                If body Is Nothing Then body = Encoding.ASCII.GetBytes(status)
+                Console.WriteLine(request & " -> " & status)
+                Dim head As Byte() = Encoding.ASCII.GetBytes("HTTP/1.1 " & status & vbCrLf & "Content-Length: " & body.Length & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
+                stream.Write(head, 0, head.Length)
+                stream.Write(body, 0, body.Length)
+            Catch ex As IOException
+            End Try
         End Using
     End Sub
 End Module
