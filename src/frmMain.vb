@@ -448,6 +448,9 @@ Public Class frmMain
 
                                 If tmp.ToUpperInvariant.Contains("HTTP:") Then
                                     s_last_url = tmp.Substring(tmp.ToUpperInvariant.IndexOf("HTTP:"))
+                                    If s_last_url.Contains("""") Then
+                                        s_last_url = s_last_url.Substring(0, s_last_url.IndexOf(""""))
+                                    End If
                                 End If
                                 'Return http:// or mms:// from the .asx file
                                 If tmp.ToUpperInvariant.Contains("MMS:") And tmp.ToUpperInvariant.Contains("<REF ") Then
