@@ -36,7 +36,7 @@ Partial Class frmMain
 		Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
 		Me.mnuFile = New System.Windows.Forms.ToolStripMenuItem()
 		Me.mnuFileExit = New System.Windows.Forms.ToolStripMenuItem()
-		Me.ToolsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+		Me.mnuOptions = New System.Windows.Forms.ToolStripMenuItem()
 		Me.mnuOptionsInternational = New System.Windows.Forms.ToolStripMenuItem()
 		Me.mnuOptionsUK = New System.Windows.Forms.ToolStripMenuItem()
 		Me.mnuHelp = New System.Windows.Forms.ToolStripMenuItem()
@@ -148,7 +148,7 @@ Partial Class frmMain
 		'
 		'MenuStrip1
 		'
-		Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuFile, Me.ToolsToolStripMenuItem, Me.mnuHelp})
+		Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuFile, Me.mnuOptions, Me.mnuHelp})
 		Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
 		Me.MenuStrip1.Name = "MenuStrip1"
 		Me.MenuStrip1.Size = New System.Drawing.Size(568, 33)
@@ -168,13 +168,13 @@ Partial Class frmMain
 		Me.mnuFileExit.Size = New System.Drawing.Size(111, 30)
 		Me.mnuFileExit.Text = "E&xit"
 		'
-		'ToolsToolStripMenuItem
+		'mnuOptions
 		'
-		Me.ToolsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuOptionsInternational, Me.mnuOptionsUK})
-		Me.ToolsToolStripMenuItem.Name = "ToolsToolStripMenuItem"
-		Me.ToolsToolStripMenuItem.Size = New System.Drawing.Size(88, 29)
-		Me.ToolsToolStripMenuItem.Text = "&Options"
-		Me.ToolsToolStripMenuItem.Visible = False
+		Me.mnuOptions.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuOptionsInternational, Me.mnuOptionsUK})
+		Me.mnuOptions.Name = "mnuOptions"
+		Me.mnuOptions.Size = New System.Drawing.Size(88, 29)
+		Me.mnuOptions.Text = "&Options"
+		Me.mnuOptions.Visible = False
 		'
 		'mnuOptionsInternational
 		'
@@ -246,7 +246,7 @@ Partial Class frmMain
 	Friend WithEvents MenuStrip1 As MenuStrip
 	Friend WithEvents mnuFile As ToolStripMenuItem
 	Friend WithEvents mnuFileExit As ToolStripMenuItem
-	Friend WithEvents ToolsToolStripMenuItem As ToolStripMenuItem
+	Friend WithEvents mnuOptions As ToolStripMenuItem
 	Friend WithEvents mnuHelp As ToolStripMenuItem
 	Friend WithEvents mnuHelpAbout As ToolStripMenuItem
 	Friend WithEvents mnuOptionsInternational As ToolStripMenuItem
