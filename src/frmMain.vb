@@ -165,24 +165,22 @@ Public Class frmMain
             For Each node In mStationsDoc.DocumentElement.SelectNodes("brand")
                 Dim refid As String = node.Attributes.GetNamedItem("refid").InnerText
                 Dim stn As String = GetStationName(refid)
-                Dim medianame As String = "shout"
-                Dim streamNodes As XmlNodeList = node.SelectNodes("transport/media[@type='" & medianame & "']/stream")
+                Dim streamNodes As XmlNodeList = node.SelectNodes("transport/media[@type='shout']/stream")
                 If streamNodes.Count > 0 Then
-                    Dim url As String = ""
                     Dim ukUrl As String = ""
-                    If url = "" Then
-                        url = streamNodes(0).Attributes.GetNamedItem("url").InnerText
-                    End If
-
+                    Dim internationalUrl As String = ""
                     If ukUrl = "" Then
                         ukUrl = streamNodes(0).Attributes.GetNamedItem("url").InnerText
+                    End If
+
+                    If internationalUrl = "" Then
+                        internationalUrl = streamNodes(0).Attributes.GetNamedItem("url").InnerText
                     End If
 
                     ' Feed entries whose display name contains "world" are skipped, because a
                     ' fixed World Service entry is added below.
                     If Not stn.ToUpperInvariant.Contains("WORLD") Then
-						Dim s As New clsStation(stn, url, ukUrl, True)
-						lstStations.Items.Add(s)
+						lstStations.Items.Add(New clsStation(stn, ukUrl, internationalUrl, True))
                     End If
                 End If
             Next
