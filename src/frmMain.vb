@@ -434,27 +434,25 @@ Public Class frmMain
                     req.Credentials = CredentialCache.DefaultCredentials
                     Dim resp As HttpWebResponse = CType(req.GetResponse(), HttpWebResponse)
 
-                    Dim s_last_url As String = ""
-                    Dim body As String = ""
+                    Dim streamUrl As String = ""
                     Using respStream As Stream = resp.GetResponseStream()
                         Using reader As StreamReader = New StreamReader(respStream, Encoding.UTF8)
                             ' Reading stops at the first line that yields a URL, so only the first
                             ' stream in a playlist is ever played.
-                            While Not reader.EndOfStream And s_last_url = ""
-                                Dim tmp As String = reader.ReadLine()
-                                body += tmp & Environment.NewLine
+                            While Not reader.EndOfStream And streamUrl = ""
+                                Dim line As String = reader.ReadLine()
 
-                                If tmp.ToUpperInvariant.Contains("HTTP:") Then
-                                    s_last_url = tmp.Substring(tmp.ToUpperInvariant.IndexOf("HTTP:"))
-                                    If s_last_url.Contains("""") Then
-                                        s_last_url = s_last_url.Substring(0, s_last_url.IndexOf(""""))
+                                If line.ToUpperInvariant.Contains("HTTP:") Then
+                                    streamUrl = line.Substring(line.ToUpperInvariant.IndexOf("HTTP:"))
+                                    If streamUrl.Contains("""") Then
+                                        streamUrl = streamUrl.Substring(0, streamUrl.IndexOf(""""))
                                     End If
                                 End If
                                 'Return http:// or mms:// from the .asx file
-                                If tmp.ToUpperInvariant.Contains("MMS:") And tmp.ToUpperInvariant.Contains("<REF ") Then
-                                    s_last_url = tmp.Substring(tmp.ToUpperInvariant.IndexOf("MMS:"))
-                                    If s_last_url.Contains("""") Then
-                                        s_last_url = s_last_url.Substring(0, s_last_url.IndexOf(""""))
+                                If line.ToUpperInvariant.Contains("MMS:") And line.ToUpperInvariant.Contains("<REF ") Then
+                                    streamUrl = line.Substring(line.ToUpperInvariant.IndexOf("MMS:"))
+                                    If streamUrl.Contains("""") Then
+                                        streamUrl = streamUrl.Substring(0, streamUrl.IndexOf(""""))
                                     End If
                                 End If
                                 ' Keeps the window painting and responding while the playlist
@@ -464,7 +462,7 @@ Public Class frmMain
                         End Using
                     End Using
 
-                    wmp.URL = s_last_url
+                    wmp.URL = streamUrl
                 Catch ex As Exception
                     MessageBox.Show(Me, "Failed to play radio station: either you lost your Internet connection, or the station is down, or it's a bug!", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Exit Sub
