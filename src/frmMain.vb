@@ -580,7 +580,7 @@ Public Class frmMain
     End Sub
 
     Private Sub mnuHelpAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelpAbout.Click
-        MessageBox.Show(Application.ProductName & Chr(9) & Application.ProductVersion, Application.ProductName, _
+        MessageBox.Show(Application.ProductName & vbTab & Application.ProductVersion, Application.ProductName, _
               MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
